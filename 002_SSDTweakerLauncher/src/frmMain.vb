@@ -196,6 +196,8 @@ Public Class frmMain
     Private Sub cmdUninstall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUninstall.Click
 
         Try
+            ' Mono's File.Delete does not throw for a missing folder, as the .NET Framework does.
+            If Not Directory.Exists(SoftwareInstallToFilePath) Then Throw New DirectoryNotFoundException(SoftwareInstallToFilePath)
             File.Delete(SoftwareInstallToFilePath & SoftwareInstallToFileName)
         Catch ex As Exception
             ErrorManager("Error Deleting File: " & SoftwareInstallToFilePath & SoftwareInstallToFileName & vbCrLf & "Please make sure this program is not running or restart your computer and try again.", MessageBoxIcon.Information)
