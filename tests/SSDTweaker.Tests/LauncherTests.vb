@@ -9,6 +9,8 @@ Public Class LauncherTests
     Private ReadOnly Installed As String = Company & "/SSD Tweaker/SSD Tweaker.exe"
     Private ReadOnly Shortcut As String = SpecialDirectories.Desktop & "/SSD Tweaker.lnk"
     Private ReadOnly TempCopy As String = SpecialDirectories.Temp & "/SSD Tweaker.exe"
+    ' The install folder as frmMain_Load writes it, which the shortcut and the error message show.
+    Private ReadOnly WrittenFolder As String = SpecialDirectories.ProgramFiles & "\Mimetro.com\SSD Tweaker\"
     Private ReadOnly Built As Byte() = File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SSD Tweaker.exe"))
     Private ReadOnly Opened As New List(Of frmMain)
 
@@ -37,9 +39,9 @@ Public Class LauncherTests
         Dim launcher As frmMain = OpenLauncher()
         Assert.Empty(MessagesShownBy(Sub() launcher.cmdInstall.PerformClick()))
         Assert.Equal(Built, File.ReadAllBytes(Installed))
-        Dim target As String = SpecialDirectories.ProgramFiles & "\Mimetro.com\SSD Tweaker\SSD Tweaker.exe"
+        Dim target As String = WrittenFolder & "SSD Tweaker.exe"
         Assert.Equal({"TargetPath=" & target, "WindowStyle=1", "Description=Run SSD Tweaker for Windows",
-                      "WorkingDirectory=" & SpecialDirectories.ProgramFiles & "\Mimetro.com\SSD Tweaker\", "IconLocation=" & target & ", 0"},
+                      "WorkingDirectory=" & WrittenFolder, "IconLocation=" & target & ", 0"},
                      File.ReadAllLines(Shortcut))
         Assert.True(EndStarted("SSD Tweaker.exe"))
         Assert.True(launcher.IsDisposed)
@@ -93,7 +95,7 @@ Public Class LauncherTests
         Dim launcher As frmMain = OpenLauncher()
         Dim shown As List(Of String) = MessagesShownBy(Sub() launcher.cmdUninstall.PerformClick())
         Assert.Equal(2, shown.Count)
-        Assert.StartsWith("Error Deleting File: " & SpecialDirectories.ProgramFiles & "\Mimetro.com\SSD Tweaker\SSD Tweaker.exe", shown(0))
+        Assert.StartsWith("Error Deleting File: " & WrittenFolder & "SSD Tweaker.exe", shown(0))
         Assert.Equal("Removal Complete.", shown(1))
     End Sub
 

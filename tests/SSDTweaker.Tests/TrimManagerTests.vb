@@ -32,8 +32,11 @@ Public Class TrimManagerTests
     Public Sub AhciLinesFollowTheStartValueAndNoKeyPrintsNothing()
         Dim key As String = "SYSTEM\CurrentControlSet\services\msahci"
         Dim made As String = key
-        For Each parent As String In {"SYSTEM", "SYSTEM\CurrentControlSet", "SYSTEM\CurrentControlSet\services"}.Reverse()
-            If Registry.LocalMachine.OpenSubKey(parent) Is Nothing Then made = parent
+        For Each parent As String In {"SYSTEM", "SYSTEM\CurrentControlSet", "SYSTEM\CurrentControlSet\services"}
+            If Registry.LocalMachine.OpenSubKey(parent) Is Nothing Then
+                made = parent
+                Exit For
+            End If
         Next
         Try
             Assert.Equal("", AhciReport())
