@@ -60,13 +60,13 @@ Public Class dialogTRIM
         'Create Text
         Try
             AddOutputText("Writing TRIM Data....")
-            Dim FS As New FileStream(TRIMFile, FileMode.CreateNew)
-            ' Seeking past the end and writing one byte grows the file to that offset plus one
-            ' byte, so it takes up the free space without writing every byte. For example, 10,240
-            ' MB gives an offset of 10,737,418,240.
-            FS.Seek(GetFreeSpace(DriveLetter) * 1024 * 1024, SeekOrigin.Begin)
-            FS.WriteByte(0)
-            FS.Close()
+            Using FS As New FileStream(TRIMFile, FileMode.CreateNew)
+                ' Seeking past the end and writing one byte grows the file to that offset plus one
+                ' byte, so it takes up the free space without writing every byte. For example, 10,240
+                ' MB gives an offset of 10,737,418,240.
+                FS.Seek(GetFreeSpace(DriveLetter) * 1024 * 1024, SeekOrigin.Begin)
+                FS.WriteByte(0)
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -77,7 +77,7 @@ Public Class dialogTRIM
         'Delete Text
         Try
             AddOutputText("Freeing TRIM Data....")
-            If File.Exists(TRIMFile) Then File.Delete(TRIMFile) Else MsgBox("Error Finding TRIM File: " & TRIMFile)
+            If File.Exists(TRIMFile) Then File.Delete(TRIMFile) Else MsgBox("Error Finding TRIM File: " & TRIMFile) : Exit Sub
             AddOutputText("Freeing Successful....")
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -144,7 +144,9 @@ Public Class dialogTRIM
             With reg
                 ' A missing Start value reads as "5", which reports not detected. A missing or
                 ' unopenable key throws, and nothing is printed.
-                ahci = .OpenSubKey("SYSTEM\CurrentControlSet\services\msahci", True).GetValue("Start", "5").ToString
+                Using key As Microsoft.Win32.RegistryKey = .OpenSubKey("SYSTEM\CurrentControlSet\services\msahci")
+                    ahci = key.GetValue("Start", "5").ToString
+                End Using
                 If ahci = "0" Then
                     AddOutputText("AHCI Detected. OK")
                 Else
@@ -176,7 +178,7 @@ Public Class dialogTRIM
             With New ManagementObjectSearcher("SELECT * FROM Win32_DiskDrive")
                 For Each Result As ManagementObject In .Get
                     ' Lists every physical disk, not only the selected one.
-                    AddOutputText(Result("Model").ToString & " FW:" & Result("FirmwareRevision").ToString & " SN:" & Result("SerialNumber").ToString)
+                    AddOutputText(Result("Model") & " FW:" & Result("FirmwareRevision") & " SN:" & Result("SerialNumber"))
                     AddOutputText("")
                 Next
             End With

@@ -71,23 +71,23 @@ Public Class frmMain
 
         Try
             'Read Stream
-            Dim streamReader As Stream
             ' The manifest name is the root namespace plus the file name, so the embedded file
             ' must be named "SSD Tweaker.exe" within this project.
-            streamReader = Assembly.GetExecutingAssembly().GetManifestResourceStream("SSDTweaker.Launcher." & StreamName)
+            Using streamReader As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream("SSDTweaker.Launcher." & StreamName)
 
 
-            'CopyIt
-            Dim fs As New FileStream(FileName, FileMode.OpenOrCreate)
+                'CopyIt
+                Using fs As New FileStream(FileName, FileMode.Create)
 
-            ' Copies exactly Length bytes, one at a time. If the resource name is not found,
-            ' GetManifestResourceStream returns Nothing, so this line throws and the error is
-            ' shown before False is returned.
-            For i As Long = 1 To streamReader.Length
-                fs.WriteByte(CType(streamReader.ReadByte(), Byte))
-            Next
+                    ' Copies exactly Length bytes, one at a time. If the resource name is not found,
+                    ' GetManifestResourceStream returns Nothing, so this line throws and the error is
+                    ' shown before False is returned.
+                    For i As Long = 1 To streamReader.Length
+                        fs.WriteByte(CType(streamReader.ReadByte(), Byte))
+                    Next
 
-            fs.Close()
+                End Using
+            End Using
             Return True
 
 
@@ -124,11 +124,12 @@ Public Class frmMain
                 .Start()
             End With
 
-            ' The form closes only if Start succeeded. Failures are swallowed and leave the form
+            ' The form closes only if Start succeeded. Failures are shown and leave the form
             ' open.
             Me.Close()
 
         Catch ex As Exception
+            ErrorManager(ex.Message, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -215,7 +216,7 @@ Public Class frmMain
         Catch ex As Exception
         End Try
 
-        ErrorManager("Removal Complete.", MessageBoxIcon.Information)
+        If Not File.Exists(SoftwareInstallToFilePath & SoftwareInstallToFileName) Then ErrorManager("Removal Complete.", MessageBoxIcon.Information)
 
     End Sub
 End Class

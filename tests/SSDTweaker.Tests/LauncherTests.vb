@@ -48,13 +48,18 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
-    Public Sub InstallWithoutDesktopIconCopiesAndSaysInstalledThenTheNextStartOffersTheUpdate()
+    Public Sub InstallWithoutDesktopIconCopiesAndSaysInstalledThenTheNextStartUpdatesOverALargerFile()
         Dim launcher As frmMain = OpenLauncher()
         launcher.chkDesktopIcon.Checked = False
         Assert.Equal({"Installed"}, MessagesShownBy(Sub() launcher.cmdInstall.PerformClick()))
         Assert.Equal(Built, File.ReadAllBytes(Installed))
         Assert.False(File.Exists(Shortcut))
-        Assert.Equal("Update SSD Tweaker to v1.9.1", OpenLauncher().cmdInstall.Text)
+        Dim update As frmMain = OpenLauncher()
+        Assert.Equal("Update SSD Tweaker to v1.9.1", update.cmdInstall.Text)
+        File.WriteAllBytes(Installed, Built.Concat(Built).ToArray())
+        update.chkDesktopIcon.Checked = False
+        Assert.Equal({"Installed"}, MessagesShownBy(Sub() update.cmdInstall.PerformClick()))
+        Assert.Equal(Built, File.ReadAllBytes(Installed))
     End Sub
 
     <Fact>

@@ -84,12 +84,12 @@ Public Class TrimManagerTests
     End Sub
 
     <Fact>
-    Public Sub MakeTrimFileWhereTheFileCannotBeMadeShowsBothErrors()
+    Public Sub MakeTrimFileWhereTheFileCannotBeMadeShowsBothErrorsAndNoSuccess()
         Using dialog As New dialogTRIM
             Dim shown As List(Of String) = MessagesShownBy(Sub() dialog.MakeTRIMFile("/no-such-folder/"))
             Assert.Equal(2, shown.Count)
             Assert.Equal("Error Finding TRIM File: /no-such-folder/TRIM_Fill.tmp", shown(1))
-            Assert.EndsWith(String.Join(vbNewLine, Closing), dialog.txtOutput.Text)
+            Assert.EndsWith("Freeing TRIM Data....", dialog.txtOutput.Text)
         End Using
     End Sub
 
