@@ -73,7 +73,7 @@ Public Class frmMain
             'Read Stream
             ' The manifest name is the root namespace plus the file name, so the embedded file
             ' must be named "SSD Tweaker.exe" within this project.
-            Using streamReader As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream("SSDTweaker.Launcher." & StreamName)
+            Using resourceStream As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream("SSDTweaker.Launcher." & StreamName)
 
 
                 'CopyIt
@@ -82,8 +82,8 @@ Public Class frmMain
                     ' Copies exactly Length bytes, one at a time. If the resource name is not found,
                     ' GetManifestResourceStream returns Nothing, so this line throws and the error is
                     ' shown before False is returned.
-                    For i As Long = 1 To streamReader.Length
-                        fs.WriteByte(CType(streamReader.ReadByte(), Byte))
+                    For i As Long = 1 To resourceStream.Length
+                        fs.WriteByte(CType(resourceStream.ReadByte(), Byte))
                     Next
 
                 End Using
