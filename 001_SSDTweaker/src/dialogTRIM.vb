@@ -26,8 +26,8 @@ Public Class dialogTRIM
         DetectWindowsVersion()
         DetectAHCI()
         AddOutputText("")
-        AddOutputText("Drive Free Space: " & GetFreeSpace(Strings.Left(cboDriveList.Text, 3)).ToString & "MB")
-        AddOutputText("Drive Total Space: " & GetTotalSpace(Strings.Left(cboDriveList.Text, 3)).ToString & "GB")
+        AddOutputText("Drive Free Space: " & GetFreeSpace(Strings.Left(cboDriveList.Text, 3)) & "MB")
+        AddOutputText("Drive Total Space: " & GetTotalSpace(Strings.Left(cboDriveList.Text, 3)) & "GB")
         AddOutputText("")
         AddOutputText("Press OK to start the process.")
     End Sub
@@ -117,7 +117,7 @@ Public Class dialogTRIM
         For Each drive As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
             If drive.IsReady = True And drive.DriveType = IO.DriveType.Fixed Then
                 Dim sDriveSize As String = GetTotalSpace(drive.RootDirectory.ToString) & "GB"
-                cboDriveList.Items.Add(drive.RootDirectory.ToString & " - " & drive.VolumeLabel.ToString & " (" & sDriveSize & ") =  - " & drive.DriveFormat)
+                cboDriveList.Items.Add(drive.RootDirectory.ToString & " - " & drive.VolumeLabel & " (" & sDriveSize & ") =  - " & drive.DriveFormat)
             End If
         Next
     End Sub
@@ -163,7 +163,7 @@ Public Class dialogTRIM
     End Sub
 
     Public Sub DetectWindowsVersion()
-        Dim osversion As String = (Strings.Left(My.Computer.Info.OSVersion, 3))
+        Dim osversion As String = Strings.Left(My.Computer.Info.OSVersion, 3)
         If osversion = "6.1" Then
             AddOutputText("Windows 7 Detected. OK")
         Else
